@@ -21,7 +21,7 @@ Public Class LocalizationEditor
 #Region " Data Grid manipulation "
 
     ''' <summary>
-    ''' One grid row. Each language property reads and writes through the indexer of the wrapped
+    ''' One grid row. Each language property reads and writes through Value(language) of the wrapped
     ''' LocalizedString, and the mapping names in CreateGrid must match these property names
     ''' exactly.
     ''' </summary>
@@ -48,50 +48,50 @@ Public Class LocalizationEditor
 
         Public Property EnglishValue() As String
             Get
-                Return Me._InnerLocalizedString(Language.ApplicationLanguage.English)
+                Return Me._InnerLocalizedString.Value(Language.ApplicationLanguage.English)
             End Get
             Set(ByVal Value As String)
-                Me._InnerLocalizedString(Language.ApplicationLanguage.English) = Value
+                Me._InnerLocalizedString.Value(Language.ApplicationLanguage.English) = Value
             End Set
         End Property
         Public Property SpanishValue() As String
             Get
-                Return Me._InnerLocalizedString(Language.ApplicationLanguage.Spanish)
+                Return Me._InnerLocalizedString.Value(Language.ApplicationLanguage.Spanish)
             End Get
             Set(ByVal Value As String)
-                Me._InnerLocalizedString(Language.ApplicationLanguage.Spanish) = Value
+                Me._InnerLocalizedString.Value(Language.ApplicationLanguage.Spanish) = Value
             End Set
         End Property
         Public Property FrenchValue() As String
             Get
-                Return Me._InnerLocalizedString(Language.ApplicationLanguage.French)
+                Return Me._InnerLocalizedString.Value(Language.ApplicationLanguage.French)
             End Get
             Set(ByVal Value As String)
-                Me._InnerLocalizedString(Language.ApplicationLanguage.French) = Value
+                Me._InnerLocalizedString.Value(Language.ApplicationLanguage.French) = Value
             End Set
         End Property
         Public Property GermanValue() As String
             Get
-                Return Me._InnerLocalizedString(Language.ApplicationLanguage.German)
+                Return Me._InnerLocalizedString.Value(Language.ApplicationLanguage.German)
             End Get
             Set(ByVal Value As String)
-                Me._InnerLocalizedString(Language.ApplicationLanguage.German) = Value
+                Me._InnerLocalizedString.Value(Language.ApplicationLanguage.German) = Value
             End Set
         End Property
         Public Property DutchValue() As String
             Get
-                Return Me._InnerLocalizedString(Language.ApplicationLanguage.Dutch)
+                Return Me._InnerLocalizedString.Value(Language.ApplicationLanguage.Dutch)
             End Get
             Set(ByVal Value As String)
-                Me._InnerLocalizedString(Language.ApplicationLanguage.Dutch) = Value
+                Me._InnerLocalizedString.Value(Language.ApplicationLanguage.Dutch) = Value
             End Set
         End Property
         Public Property PortugueseValue() As String
             Get
-                Return Me._InnerLocalizedString(Language.ApplicationLanguage.Portuguese)
+                Return Me._InnerLocalizedString.Value(Language.ApplicationLanguage.Portuguese)
             End Get
             Set(ByVal Value As String)
-                Me._InnerLocalizedString(Language.ApplicationLanguage.Portuguese) = Value
+                Me._InnerLocalizedString.Value(Language.ApplicationLanguage.Portuguese) = Value
             End Set
         End Property
     End Class
@@ -226,16 +226,16 @@ Public Class LocalizationEditor
         Next
 
         ' Move to the clipboard
-        Clipboard.SetDataObject(stringBuilder.ToString(), False)
+        System.Windows.Forms.Clipboard.SetDataObject(stringBuilder.ToString(), False)
     End Sub
 
     Protected Sub PasteColumnLink_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles PasteColumnLink.LinkClicked
         ' Does nothing when the clipboard holds no text.
-        If Not (Clipboard.GetDataObject().GetDataPresent(GetType(String))) Then
+        If Not (System.Windows.Forms.Clipboard.GetDataObject().GetDataPresent(GetType(String))) Then
             Return
         End If
 
-        Dim s As String = CType(Clipboard.GetDataObject().GetData(GetType(String)), String)
+        Dim s As String = CType(System.Windows.Forms.Clipboard.GetDataObject().GetData(GetType(String)), String)
 
         ' CChar keeps only the first character of Environment.NewLine, the carriage return on
         ' Windows, so every piece after the first starts with a line feed that RemoveControlChars
