@@ -41,9 +41,12 @@ Public Class TemplateField
 
         field._Name = _Name
         field._ImportExpression = _ImportExpression
-        ' The caption object is assigned, not copied; if LocalizedString is a reference type,
-        ' the clone and the original share one caption.
-        field._Caption = _Caption
+        ' The caption is copied through its own file layout, every language included, so the
+        ' clone and the original do not share one caption.
+        Dim stream As New IO.MemoryStream
+        _Caption.WriteTo(New BinaryWriter(stream))
+        stream.Position = 0
+        field._Caption = New LocalizedString(New BinaryReader(stream))
         field._BorderStyle = _BorderStyle
         field._Type = _Type
         field._DefaultValue = _DefaultValue

@@ -21,9 +21,12 @@ Public Class TemplatePage
         Dim page As New TemplatePage()
 
         page._Name = _Name
-        ' The title object is assigned, not copied; if LocalizedString is a reference type,
-        ' the clone and the original share one title.
-        page._Title = _Title
+        ' The title is copied through its own file layout, every language included, so the
+        ' clone and the original do not share one title.
+        Dim stream As New IO.MemoryStream
+        _Title.WriteTo(New BinaryWriter(stream))
+        stream.Position = 0
+        page._Title = New LocalizedString(New BinaryReader(stream))
 
         Return page
     End Function

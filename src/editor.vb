@@ -400,12 +400,13 @@ Public Class Editor
   End Sub
 
   Protected Sub CutNode(node As EditorNode)
-    ' The cut node leaves the tree, so the selection and the grid are refreshed before the
-    ' template is notified.
+    ' The cut node leaves the tree, so its template is taken first, and the selection and the
+    ' grid are refreshed before the template is notified.
+    Dim template As TemplateNode = node.CurrentTemplate
     Clipboard.Cut(node)
     UpdateEditor()
     UpdatePropertyGrid()
-    Tree.CurrentTemplate.NotifyUpdate()
+    template.NotifyUpdate()
   End Sub
 
   Protected Sub CopyNode(node As EditorNode)
@@ -472,10 +473,11 @@ Public Class Editor
         MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then Return
     End If
 
+    Dim template As TemplateNode = node.CurrentTemplate
     node.Remove()
     UpdateEditor()
     UpdatePropertyGrid()
-    Tree.CurrentTemplate.NotifyUpdate
+    template.NotifyUpdate
   End Sub
 
   Protected Sub CloseTemplate(templateNode As TemplateNode)
