@@ -71,6 +71,17 @@ Public Class LocalizedString
     End Sub
 
     ''' <summary>
+    ''' A copy of its own holding every language, made through WriteTo and the reading
+    ''' constructor.
+    ''' </summary>
+    Public Function Clone() As LocalizedString
+        Dim stream As New IO.MemoryStream
+        WriteTo(New IO.BinaryWriter(stream))
+        stream.Position = 0
+        Return New LocalizedString(New IO.BinaryReader(stream))
+    End Function
+
+    ''' <summary>
     ''' Orders by the current-language Value using VB string comparison.
     ''' </summary>
     Public Function CompareTo(ByVal obj As Object) As Integer Implements IComparable.CompareTo

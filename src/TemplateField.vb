@@ -41,12 +41,8 @@ Public Class TemplateField
 
         field._Name = _Name
         field._ImportExpression = _ImportExpression
-        ' The caption is copied through its own file layout, every language included, so the
-        ' clone and the original do not share one caption.
-        Dim stream As New IO.MemoryStream
-        _Caption.WriteTo(New BinaryWriter(stream))
-        stream.Position = 0
-        field._Caption = New LocalizedString(New BinaryReader(stream))
+        ' The caption is copied with every language, so the clone and the original do not share it.
+        field._Caption = _Caption.Clone()
         field._BorderStyle = _BorderStyle
         field._Type = _Type
         field._DefaultValue = _DefaultValue

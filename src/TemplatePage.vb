@@ -21,12 +21,8 @@ Public Class TemplatePage
         Dim page As New TemplatePage()
 
         page._Name = _Name
-        ' The title is copied through its own file layout, every language included, so the
-        ' clone and the original do not share one title.
-        Dim stream As New IO.MemoryStream
-        _Title.WriteTo(New BinaryWriter(stream))
-        stream.Position = 0
-        page._Title = New LocalizedString(New BinaryReader(stream))
+        ' The title is copied with every language, so the clone and the original do not share it.
+        page._Title = _Title.Clone()
 
         Return page
     End Function
