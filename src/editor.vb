@@ -327,10 +327,11 @@ Public Class Editor
     Handles PropertyGrid.Enter
 
     ' Entering and leaving the grid changes the active control, which decides which edit commands
-    ' UpdateEditor enables.
+    ' UpdateEditor enables. Mono raises Enter before the form's active control is the grid, so the
+    ' update waits until the focus has moved.
     PropertyGridLabel.BackColor = SystemColors.ActiveCaption
     PropertyGridLabel.ForeColor = SystemColors.ActiveCaptionText
-    UpdateEditor()
+    BeginInvoke(New MethodInvoker(AddressOf UpdateEditor))
   End Sub
 
   Protected Sub PropertyGrid_Leave(sender As Object, e As EventArgs) _
@@ -727,6 +728,13 @@ Public Class Editor
 
   Protected Sub UpdateEditor()
 
+    ' Under Mono, removing a node keeps the selection on a removed node and the tree's context menu
+    ' on the removed node's menu, so both are cleared here.
+    If Tree.SelectedNode IsNot Nothing AndAlso Tree.SelectedNode.TreeView Is Nothing Then
+      Tree.SelectedNode = Nothing
+    End If
+    If Tree.SelectedNode Is Nothing Then Tree.ContextMenu = Nothing
+
     ' MAIN MENU >> FILE >> CLOSE ALL
 
     FileCloseAllMenuItem.Enabled = Not Tree.Nodes.Count = 0
@@ -757,10 +765,10 @@ Public Class Editor
 
     ' ACTIVE CONTROL -> TREE
 
-    If ActiveControl Is Tree Then
-      ' Edit commands and node buttons are enabled only while the tree has focus. So with the
-      ' property grid focused, the menu shortcuts Ctrl+X, Ctrl+C, Ctrl+V and Del do not act on
-      ' tree nodes.
+    If ActiveControl Is Tree OrElse ActiveControl Is ToolBar Then
+      ' Edit commands and node buttons are enabled only while the tree (or, under Mono, the
+      ' toolbar after a click) has focus. So with the property grid focused, the menu shortcuts
+      ' Ctrl+X, Ctrl+C, Ctrl+V and Del do not act on tree nodes.
       If TypeOf Tree.SelectedNode Is TemplateNode Then
 
         EditCutMenuItem.Enabled = False

@@ -143,6 +143,42 @@ Public Class EditorTests
         Assert.Equal(0, template.Nodes.Count)
     End Sub
 
+    <Fact> Public Sub ClosingOrDeletingLeavesNothingOfTheRemovedNodesToActOn()
+        Dim page As TreeNode = NewTemplateWithPages("A").Nodes(0)
+        Click(form, "TemplatePageAddFieldMenuItem")
+
+        Click(form, "TemplateFieldDeleteMenuItem")
+        If tree.ContextMenu IsNot Nothing Then
+            For Each item As MenuItem In tree.ContextMenu.MenuItems
+                item.PerformClick()
+            Next
+        End If
+        tree.SelectedNode = page
+        Click(form, "TemplatePageAddFieldMenuItem")
+        Answer("No")
+        Click(form, "FileCloseMenuItem")
+
+        Assert.Equal(0, tree.Nodes.Count)
+        Assert.Null(Part(Of PropertyGrid)(form, "PropertyGrid").SelectedObject)
+        Assert.Equal("Nothing selected", Part(Of Label)(form, "PropertyGridLabel").Text)
+        Assert.False(Part(Of MenuItem)(form, "FileSaveMenuItem").Enabled)
+        Assert.Null(tree.ContextMenu)
+    End Sub
+
+    <Fact> Public Sub NodeCommandsFollowAClickOnTheToolbarButNotOnTheGrid()
+        Dim template As TemplateNode = NewTemplateWithPages("A")
+        tree.Focus()
+
+        For Each name As String In {"CopyButton", "PasteButton"}
+            MouseClick(Part(Of ToolBar)(form, "ToolBar"), Part(Of ToolBarButton)(form, name).Rectangle.Location + New Size(5, 5))
+        Next
+        Assert.Equal(2, template.Nodes.Count)
+        MouseClick(Part(Of PropertyGrid)(form, "PropertyGrid"), New Point(100, 60))
+        System.Windows.Forms.Application.DoEvents()
+
+        Assert.False(Part(Of MenuItem)(form, "EditDeleteMenuItem").Enabled)
+    End Sub
+
     <Fact> Public Sub AnEditMarksUnsavedAndSaveAllWritesEveryTemplate()
         Dim first As TemplateNode = OpenSaved(New TemplateNode())
         Dim second As TemplateNode = OpenSaved(New TemplateNode())

@@ -21,6 +21,20 @@ Public Module TestSupport
     End Function
 
     ''' <summary>
+    ''' Presses and releases the left button, as the mouse does, on the innermost control at the point.
+    ''' </summary>
+    Public Sub MouseClick(target As Control, at As Point)
+        Dim inner As Control = target.GetChildAtPoint(at)
+        If inner IsNot Nothing Then
+            MouseClick(inner, at - New Size(inner.Location))
+            Return
+        End If
+        Dim position As New IntPtr(at.Y << 16 Or at.X)
+        Invoke(target, "WndProc", Message.Create(target.Handle, &H201, New IntPtr(1), position))
+        Invoke(target, "WndProc", Message.Create(target.Handle, &H202, IntPtr.Zero, position))
+    End Sub
+
+    ''' <summary>
     ''' Once a modal window of type T is open, runs the action on it and closes it.
     ''' </summary>
     Public Sub OnModal(Of T As Form)(action As Action(Of T))
