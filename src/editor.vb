@@ -80,10 +80,8 @@ Public Class Editor
   Protected Sub FileExitMenuItem_Click(sender As Object, e As EventArgs) _
     Handles FileExitMenuItem.Click
 
-    If QueryCloseAllTemplates Then
-      ' Close raises OnClosing, which queries the templates once more.
-      Close
-    End If
+    ' Close raises OnClosing, which queries the templates.
+    Close
   End Sub
 
   ' MAIN MENU >> EDIT
@@ -246,6 +244,8 @@ Public Class Editor
       PropertyGrid.SelectedObject)
     ' Refresh so the grid shows the value restored by the descriptor's reset.
     PropertyGrid.Refresh()
+    Tree.CurrentTemplate.NotifyUpdate()
+    UpdatePropertyGridLabel()
   End Sub
 
   ' TREE 
@@ -555,8 +555,8 @@ Public Class Editor
   Protected Sub LanguageChanged()
     If Application.ShowDialog(Localization.GetString("Message.0003"), _
       MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then Return
-    ' Closes only after the user agrees and every template may be closed.
-    If QueryCloseAllTemplates Then Close
+    ' Closes only after the user agrees; OnClosing then asks whether every template may be closed.
+    Close
   End Sub
 
   ' SUPPORT >> OPEN TEMPLATE

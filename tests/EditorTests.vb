@@ -195,10 +195,12 @@ Public Class EditorTests
         Assert.Equal("MyTemplate - Second", TemplateNode.Open(second.Path).Text)
     End Sub
 
-    <Fact> Public Sub ResetRestoresTheDefaultTitleAndIcon()
-        Dim template As Template = NewTemplateWithPages().InnerTemplate
+    <Fact> Public Sub ResetRestoresTheDefaultTitleAndIconAndMarksUnsaved()
+        Dim node As TemplateNode = NewTemplateWithPages()
+        Dim template As Template = node.InnerTemplate
         Dim defaultIcon As Icon = template.Icon
         template.Title = "Changed"
+        node.UpdateNode()
         template.Icon = New Icon(defaultIcon, 32, 32)
         Dim grid As PropertyGrid = Part(Of PropertyGrid)(form, "PropertyGrid")
         grid.Refresh()
@@ -215,6 +217,8 @@ Public Class EditorTests
 
         Assert.Equal("My Template", template.Title)
         Assert.Same(defaultIcon, template.Icon)
+        Assert.False(node.Saved)
+        Assert.Equal("MyTemplate - My Template", node.Text)
     End Sub
 
 End Class
