@@ -219,7 +219,7 @@ Public Class TemplateReader
                 field.Protected = MyBase.ReadBoolean()
                 ' Field List
                 field.List = MyBase.ReadString()
-                ' Field Mutiline
+                ' Field Multiline
                 field.Multiline = MyBase.ReadBoolean()
 
         End Select

@@ -3,7 +3,7 @@ Imports System.IO
 ''' <summary>
 ''' This class is used to write a template to a stream in a CCT version 3 format
 ''' </summary>
-Partial Public Class TemplateWriter
+Public Class TemplateWriter
     Inherits BinaryWriter
 
     ' Constructor
@@ -17,9 +17,9 @@ Partial Public Class TemplateWriter
     Public Overloads Sub Write(ByVal template As Template)
 
         ' File Version
-        MyBase.Write(3)
+        MyBase.Write(CInt(TemplateVersion.Version3))
         ' Header
-        MyBase.Write(0)
+        MyBase.Write(CInt(TemplateFileTag.Header))
         ' Template Name
         MyBase.Write(template.Name)
         ' Template Title
@@ -32,12 +32,12 @@ Partial Public Class TemplateWriter
     End Sub
     ''' <summary>
     ''' Each record starts with an Int32 tag: 0 before the template header, 1 for a page, 2 for
-    ''' a field. Integer literals make these four-byte values, matching ReadInt32 in the reader.
+    ''' a field. CInt makes these four-byte values, matching ReadInt32 in the reader.
     ''' </summary>
     Public Overloads Sub Write(ByVal templatePage As TemplatePage)
 
         ' Page
-        MyBase.Write(1)
+        MyBase.Write(CInt(TemplateFileTag.Page))
         ' Page Name
         MyBase.Write(templatePage.Name)
         ' Page Title
@@ -51,7 +51,7 @@ Partial Public Class TemplateWriter
     Public Overloads Sub Write(ByVal templateField As TemplateField)
 
         ' Field
-        MyBase.Write(2)
+        MyBase.Write(CInt(TemplateFileTag.Field))
         ' Field Name
         MyBase.Write(templateField.Name)
         ' Field Import Expression
@@ -68,7 +68,7 @@ Partial Public Class TemplateWriter
         MyBase.Write(templateField.Protected)
         ' Field List
         MyBase.Write(templateField.List)
-        ' Field Mutiline
+        ' Field Multiline
         MyBase.Write(templateField.Multiline)
 
     End Sub
