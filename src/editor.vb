@@ -538,13 +538,13 @@ Public Class Editor
   ''' <summary>
   ''' NotifyUpdate is called whatever the dialog result.
   ''' </summary>
-  Protected Function LocalizeTemplate(templateNode As TemplateNode) As Object
+  Protected Sub LocalizeTemplate(templateNode As TemplateNode)
     Dim dialog As New LocalizationEditor
     dialog.ShowDialog(templateNode)
     ' The dialog is shown modally, so it can be disposed as soon as it returns.
     dialog.Dispose()
     templateNode.NotifyUpdate()
-  End Function
+  End Sub
 
   Protected Sub ShowAbout()
     Dim aboutDialog As New AboutDialog
@@ -570,7 +570,8 @@ Public Class Editor
     ' Set open file dialog options
     openDialog.Title = Localization.GetString("UI.0005")
     ' The file extension is passed as the format argument of the localized filter string.
-    openDialog.Filter = Localization.GetString("Constant.0002", New String() {"cct"})
+    openDialog.Filter = _
+      Localization.GetString("Constant.0002", New String() {Application.TEMPLATE_EXTENSION})
     ' Several files may be chosen; each one is opened on its own.
     openDialog.Multiselect = True
     openDialog.FileName = ""
@@ -678,7 +679,7 @@ Public Class Editor
     ' Set save file dialog options
     saveDialog.Title = Localization.GetString("UI.0006")
     saveDialog.Filter = _
-      Localization.GetString("Constant.0002", New String() {"cct" })
+      Localization.GetString("Constant.0002", New String() {Application.TEMPLATE_EXTENSION})
 
     ' Set initial filename and directory
     If templateNode.Path Is Nothing Then
