@@ -190,27 +190,27 @@ Public Class LocalizationEditor
     End Sub
 
     Protected Sub PopulateGrid(ByVal templateNode As TemplateNode)
-        Dim dictionary As New ArrayList()
+        Dim items As New ArrayList()
 
         ' Row order is the template title, then each page title followed by its field captions;
         ' copy and paste match clipboard lines to rows by this position.
-        dictionary.Add(New LocalizationEditorItem("Template.Title", templateNode.InnerTemplate.TitleLocalizedString))
+        items.Add(New LocalizationEditorItem("Template.Title", templateNode.InnerTemplate.TitleLocalizedString))
 
         Dim pageNode As TemplatePageNode
         Dim fieldNode As TemplateFieldNode
         ' Every child node must be a TemplatePageNode, and each page's children
         ' TemplateFieldNodes, or the loop throws InvalidCastException.
         For Each pageNode In templateNode.Nodes
-            dictionary.Add(New LocalizationEditorItem("Page '" & pageNode.InnerTemplatePage.Name & "'.Title", pageNode.InnerTemplatePage.TitleLocalizedString))
+            items.Add(New LocalizationEditorItem("Page '" & pageNode.InnerTemplatePage.Name & "'.Title", pageNode.InnerTemplatePage.TitleLocalizedString))
 
             For Each fieldNode In pageNode.Nodes
-                dictionary.Add(New LocalizationEditorItem("Field '" & fieldNode.InnerTemplateField.Name & "'.Caption", fieldNode.InnerTemplateField.CaptionLocalizedString))
+                items.Add(New LocalizationEditorItem("Field '" & fieldNode.InnerTemplateField.Name & "'.Caption", fieldNode.InnerTemplateField.CaptionLocalizedString))
             Next
         Next
 
-        Me._ItemCount = dictionary.Count
+        Me._ItemCount = items.Count
 
-        DataGrid.DataSource = dictionary
+        DataGrid.DataSource = items
     End Sub
 
     Protected Sub CopyColumnLink_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles CopyColumnLink.LinkClicked

@@ -17,11 +17,11 @@ Public Class ResourceManager
     ''' Icons cached by resource name, so repeated GetIcon calls for one name return the same
     ''' Icon instance.
     ''' </summary>
-    Protected Shared _InnerHashtable As Hashtable
+    Protected Shared _IconCache As Hashtable
 
     ' Constructors
     Shared Sub New()
-        _InnerHashtable = New Hashtable()
+        _IconCache = New Hashtable()
         _ResourceManager = New System.Resources.ResourceManager("StringTable", Reflection.Assembly.GetExecutingAssembly())
     End Sub
 
@@ -45,15 +45,15 @@ Public Class ResourceManager
 
     Public Shared Function GetIcon(ByVal name As String) As Icon
 
-        If _InnerHashtable.ContainsKey(name) Then
+        If _IconCache.ContainsKey(name) Then
 
-            Return CType(_InnerHashtable(name), Icon)
+            Return CType(_IconCache(name), Icon)
 
         Else
 
             Dim icon As New Icon(Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream(name))
 
-            _InnerHashtable.Add(name, icon)
+            _IconCache.Add(name, icon)
 
             Return icon
 
